@@ -23,6 +23,14 @@ Partial Public Class frmConnect
         AddHandler Load, AddressOf Form1_Load
     End Sub
 
+    'Recupera las credenciales recordadas.
+    Private Sub Form1_Load(sender As Object, e As EventArgs)
+        If regkey Is Nothing OrElse regkey.GetValue("user") Is Nothing Then Return
+        txtLogin.Text = DecryptAES256(regkey.GetValue("user"), key, iv)
+        txtPass.Text = DecryptAES256(regkey.GetValue("pass"), key, iv)
+        chkRecordar.Checked = True
+    End Sub
+
     Public Function Conectar()
         If txtLogin.Text = "" Or txtPass.Text = "" Then
             MsgBox("Debe proporcionar todos los datos.", MsgBoxStyle.Exclamation)

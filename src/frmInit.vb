@@ -138,4 +138,15 @@ Partial Public Class frmInit
         reader.Close()
     End Sub
 
+    'Borra los temporales que dejan la actualización y la instalación en la carpeta del programa.
+    Sub borrarTemporales()
+        Dim applicationDir = Path.GetDirectoryName(Assembly.GetExecutingAssembly.Location)
+        For Each tmpFile In Directory.GetFiles(applicationDir, ".tmp*")
+            Try
+                File.Delete(tmpFile)
+            Catch ex As Exception
+            End Try
+        Next
+    End Sub
+
 End Class
