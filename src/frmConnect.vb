@@ -14,8 +14,8 @@ Imports System.Security
 
 
 Partial Public Class frmConnect
-    Private key As String = "<AES-KEY>"
-    Private iv As String = "<AES-IV>"
+    Private key As String = My.Settings.AesKey
+    Private iv As String = My.Settings.AesIV
     Private regkey As RegistryKey = Registry.CurrentUser.OpenSubKey("Software\JALVIRO\GaleónVDI Workspace", True)
 
     Public Sub New()
@@ -37,7 +37,7 @@ Partial Public Class frmConnect
             txtLogin.Focus()
             Return False
         End If
-        Dim result = GetUrlText("https://vdi-api.example/?api" & "&username=" & txtLogin.Text)
+        Dim result = GetUrlText(My.Settings.ApiUrl & "?api" & "&username=" & txtLogin.Text)
 
         If InStr(result, "error") Then
             MsgBox("Los datos ingresados no son correctos, ocurrió un error al consultar:" & vbCrLf & vbCrLf & result, MsgBoxStyle.Critical)

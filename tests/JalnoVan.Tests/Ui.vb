@@ -54,3 +54,15 @@ Module Ui
         Return texts
     End Function
 End Module
+
+' The stand-in VDI server of stubs/, started once for the tests that sign in.
+Module StandIns
+    Private started As Boolean
+
+    Sub StartServer()
+        If started Then Return
+        started = True
+        Dim dir = IO.Path.GetDirectoryName(GetType(StandIns).Assembly.Location)
+        VdiServer.VdiServer.Start(IO.Path.Combine(dir, "JalnoVan.exe.config"), IO.Path.Combine(dir, "users.txt"))
+    End Sub
+End Module

@@ -1,0 +1,78 @@
+Imports JalnoVan.My
+Imports Microsoft.Win32
+
+Public Class SignInTests
+    Public Sub New()
+        StandIns.StartServer()
+    End Sub
+
+    <Fact>
+    Sub SignInConnectsTheUsersDesktop()
+        Ui.Run(Sub()
+                   Dim frm = MyProject.Forms.frmConnect
+                   frm.Show()
+                   frm.chkRecordar.Checked = False
+                   frm.txtLogin.Text = "ana"
+                   frm.txtPass.Text = "no-se-usa"
+                   Assert.Empty(Ui.MessagesOf(Sub() frm.btnConectar.PerformClick()))
+                   Assert.Equal("127.0.0.1", frm.rdp.Server)
+                   Assert.Equal(33890, frm.rdp.AdvancedSettings9.RDPPort)
+                   Assert.Equal("ana.perez", frm.rdp.UserName)
+                   Assert.Equal("Escritorio-1", frm.rdp.AdvancedSettings9.ClearTextPassword)
+                   Assert.Equal("OFICINA", frm.rdp.Domain)
+                   Assert.Contains("127.0.0.1", MyProject.Forms.frmConnectionBar.lblInfo.Text)
+                   Assert.True(MyProject.Forms.frmSeamless.Visible)
+                   Assert.True(frm.rdp.FullScreen)
+
+                   ' A user whose answer has no password signs in with the one typed.
+                   frm.Show()
+                   frm.txtLogin.Text = "luis"
+                   frm.txtPass.Text = "clave-de-luis"
+                   Assert.Empty(Ui.MessagesOf(Sub() frm.btnConectar.PerformClick()))
+                   Assert.Equal("localhost", frm.rdp.Server)
+                   Assert.Equal("luis.gomez", frm.rdp.UserName)
+                   Assert.Equal("clave-de-luis", frm.rdp.AdvancedSettings9.ClearTextPassword)
+               End Sub)
+    End Sub
+
+    <Fact>
+    Sub SignInNeedsBothFieldsAndAKnownUser()
+        Ui.Run(Sub()
+                   Dim frm = MyProject.Forms.frmConnect
+                   frm.Show()
+                   frm.chkRecordar.Checked = False
+                   frm.txtLogin.Text = "ana"
+                   frm.txtPass.Text = ""
+                   Assert.Equal({"Debe proporcionar todos los datos."}, Ui.MessagesOf(Sub() frm.btnConectar.PerformClick()))
+                   frm.txtLogin.Text = "nadie"
+                   frm.txtPass.Text = "clave"
+                   Dim texts = Ui.MessagesOf(Sub() frm.btnConectar.PerformClick())
+                   Assert.Single(texts)
+                   Assert.Contains("error: el usuario nadie no existe", texts(0))
+               End Sub)
+    End Sub
+
+    <Fact>
+    Sub RememberedCredentialsAreStoredEncryptedRestoredAndForgotten()
+        Ui.Run(Sub()
+                   Dim frm = MyProject.Forms.frmConnect
+                   frm.Show()
+                   frm.txtLogin.Text = "nadie"
+                   frm.txtPass.Text = "clave-secreta"
+                   frm.chkRecordar.Checked = True
+                   Ui.MessagesOf(Sub() frm.btnConectar.PerformClick())
+                   Dim stored = Registry.CurrentUser.OpenSubKey("Software\JALVIRO\GaleónVDI Workspace")
+                   Assert.DoesNotContain("clave-secreta", CStr(stored.GetValue("pass")))
+                   Assert.DoesNotContain("nadie", CStr(stored.GetValue("user")))
+
+                   Dim restored As New frmConnect
+                   restored.Show()
+                   Assert.Equal("nadie", restored.txtLogin.Text)
+                   Assert.Equal("clave-secreta", restored.txtPass.Text)
+                   Assert.True(restored.chkRecordar.Checked)
+                   restored.chkRecordar.Checked = False
+                   Assert.Null(Registry.CurrentUser.OpenSubKey("Software\JALVIRO\GaleónVDI Workspace"))
+                   restored.Hide()
+               End Sub)
+    End Sub
+End Class
