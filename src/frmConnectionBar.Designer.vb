@@ -97,7 +97,6 @@ Partial Class frmConnectionBar
         Me.KeyPreview = True
         Me.MinimizeBox = False
         Me.Name = "frmConnectionBar"
-        Me.ShowIcon = False
         Me.ShowInTaskbar = False
         Me.StartPosition = System.Windows.Forms.FormStartPosition.Manual
         Me.Text = "frmConnectionBar"

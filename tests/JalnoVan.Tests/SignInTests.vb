@@ -2,19 +2,11 @@ Imports JalnoVan.My
 Imports Microsoft.Win32
 
 Public Class SignInTests
-    Public Sub New()
-        StandIns.StartServer()
-    End Sub
-
     <Fact>
     Sub SignInConnectsTheUsersDesktop()
         Ui.Run(Sub()
+                   Assert.Empty(StandIns.SignIn("ana", "no-se-usa"))
                    Dim frm = MyProject.Forms.frmConnect
-                   frm.Show()
-                   frm.chkRecordar.Checked = False
-                   frm.txtLogin.Text = "ana"
-                   frm.txtPass.Text = "no-se-usa"
-                   Assert.Empty(Ui.MessagesOf(Sub() frm.btnConectar.PerformClick()))
                    Assert.Equal("127.0.0.1", frm.rdp.Server)
                    Assert.Equal(33890, frm.rdp.AdvancedSettings9.RDPPort)
                    Assert.Equal("ana.perez", frm.rdp.UserName)
@@ -25,10 +17,7 @@ Public Class SignInTests
                    Assert.True(frm.rdp.FullScreen)
 
                    ' A user whose answer has no password signs in with the one typed.
-                   frm.Show()
-                   frm.txtLogin.Text = "luis"
-                   frm.txtPass.Text = "clave-de-luis"
-                   Assert.Empty(Ui.MessagesOf(Sub() frm.btnConectar.PerformClick()))
+                   Assert.Empty(StandIns.SignIn("luis", "clave-de-luis"))
                    Assert.Equal("localhost", frm.rdp.Server)
                    Assert.Equal("luis.gomez", frm.rdp.UserName)
                    Assert.Equal("clave-de-luis", frm.rdp.AdvancedSettings9.ClearTextPassword)
@@ -38,15 +27,8 @@ Public Class SignInTests
     <Fact>
     Sub SignInNeedsBothFieldsAndAKnownUser()
         Ui.Run(Sub()
-                   Dim frm = MyProject.Forms.frmConnect
-                   frm.Show()
-                   frm.chkRecordar.Checked = False
-                   frm.txtLogin.Text = "ana"
-                   frm.txtPass.Text = ""
-                   Assert.Equal({"Debe proporcionar todos los datos."}, Ui.MessagesOf(Sub() frm.btnConectar.PerformClick()))
-                   frm.txtLogin.Text = "nadie"
-                   frm.txtPass.Text = "clave"
-                   Dim texts = Ui.MessagesOf(Sub() frm.btnConectar.PerformClick())
+                   Assert.Equal({"Debe proporcionar todos los datos."}, StandIns.SignIn("ana", ""))
+                   Dim texts = StandIns.SignIn("nadie", "clave")
                    Assert.Single(texts)
                    Assert.Contains("error: el usuario nadie no existe", texts(0))
                End Sub)
@@ -54,6 +36,7 @@ Public Class SignInTests
 
     <Fact>
     Sub RememberedCredentialsAreStoredEncryptedRestoredAndForgotten()
+        StandIns.StartServer()
         Ui.Run(Sub()
                    Dim frm = MyProject.Forms.frmConnect
                    frm.Show()

@@ -53,6 +53,27 @@ Module Ui
         End Using
         Return texts
     End Function
+
+    ' Lets the message loop run for the given time, timers included.
+    Sub Pump(milliseconds As Integer)
+        Dim until = DateTime.Now.AddMilliseconds(milliseconds)
+        While DateTime.Now < until
+            Application.DoEvents()
+            Thread.Sleep(10)
+        End While
+    End Sub
+
+    ' Raises a control's event as the mouse would, through its protected On method.
+    Sub Raise(target As Control, onMethod As String)
+        GetType(Control).GetMethod(onMethod, Reflection.BindingFlags.NonPublic Or Reflection.BindingFlags.Instance).Invoke(target, {EventArgs.Empty})
+    End Sub
+
+    ' Hands a window message to the control's WndProc; returns the message's Result.
+    Function Send(target As Control, msg As Integer) As IntPtr
+        Dim args() As Object = {Message.Create(target.Handle, msg, IntPtr.Zero, IntPtr.Zero)}
+        target.GetType().GetMethod("WndProc", Reflection.BindingFlags.NonPublic Or Reflection.BindingFlags.Instance).Invoke(target, args)
+        Return CType(args(0), Message).Result
+    End Function
 End Module
 
 ' The stand-in VDI server of stubs/, started once for the tests that sign in.
@@ -65,4 +86,15 @@ Module StandIns
         Dim dir = IO.Path.GetDirectoryName(GetType(StandIns).Assembly.Location)
         VdiServer.VdiServer.Start(IO.Path.Combine(dir, "JalnoVan.exe.config"), IO.Path.Combine(dir, "users.txt"))
     End Sub
+
+    ' Signs in through frmConnect's button, as a user does; returns the message boxes' texts.
+    Function SignIn(login As String, password As String) As List(Of String)
+        StartServer()
+        Dim frm = JalnoVan.My.MyProject.Forms.frmConnect
+        frm.Show()
+        frm.chkRecordar.Checked = False
+        frm.txtLogin.Text = login
+        frm.txtPass.Text = password
+        Return Ui.MessagesOf(Sub() frm.btnConectar.PerformClick())
+    End Function
 End Module
