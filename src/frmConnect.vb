@@ -345,7 +345,7 @@ Partial Public Class frmConnect
 
     Private Sub Label5_Click(sender As Object, e As EventArgs) Handles Label5.Click
         Dim pp As String = Path.GetDirectoryName(System.Reflection.Assembly.GetExecutingAssembly.Location)
-        Process.Start(pp & "\WinMTR.exe", "203.0.113.10")
+        Process.Start(pp & "\WinMTR.exe", My.Settings.SupportHost)
 
     End Sub
 

@@ -40,6 +40,14 @@ Namespace My
                 Return CType(Me("AesIV"), String)
             End Get
         End Property
+
+        <Global.System.Configuration.ApplicationScopedSettingAttribute(),
+         Global.System.Configuration.DefaultSettingValueAttribute("127.0.0.1")>
+        Public ReadOnly Property SupportHost() As String
+            Get
+                Return CType(Me("SupportHost"), String)
+            End Get
+        End Property
     End Class
 End Namespace
 

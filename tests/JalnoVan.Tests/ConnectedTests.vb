@@ -4,6 +4,7 @@ Public Class ConnectedTests
     <Fact>
     Sub ConnectionBarHidesComesBackOnHoverAndToggles()
         Ui.Run(Sub()
+                   MyProject.Forms.frmConnectionBar.Close()
                    Assert.Empty(StandIns.SignIn("ana", "x"))
                    Dim rdp = MyProject.Forms.frmConnect.rdp
                    Dim bar = MyProject.Forms.frmConnectionBar
