@@ -21,13 +21,13 @@ Partial Public Class frmInit
         Dim applicationDir = Path.GetDirectoryName(Assembly.GetExecutingAssembly.Location)
         Dim programName = Path.GetFileName(Assembly.GetExecutingAssembly().Location)
 
-        Dim miActualizacion As String = GetUrlText("https://vdi-updates.example/?api&filesize=JalnoVan.exe")
+        Dim miActualizacion As String = GetUrlText(My.Settings.UpdateUrl & "?api&filesize=JalnoVan.exe")
         If Not miActualizacion.Contains("error") Then
             Dim lenArchivo As String = FileLen(programName)
             If miActualizacion <> lenArchivo Then
                 MsgBox("Hay una nueva versión del cliente JALVIRO GaleónVDI Workspace, se descargará automaticamente... " & vbNewLine & vbNewLine & vbNewLine & "Info:" & miActualizacion & ":" & lenArchivo, MsgBoxStyle.Information)
                 Dim tmpFile As String = ".tmp." & DateTime.Now.Ticks
-                Dim actualizicionDescargada As Boolean = getUrlFile("https://vdi-updates.example/download/JalnoVan.exe", tmpFile)
+                Dim actualizicionDescargada As Boolean = getUrlFile(My.Settings.UpdateUrl & "download/JalnoVan.exe", tmpFile)
                 If actualizicionDescargada Then
                     System.IO.File.Move(programName, applicationDir & "\.tmp." & DateTime.Now.Ticks)
                     System.IO.File.Move(tmpFile, programName)
@@ -102,7 +102,7 @@ Partial Public Class frmInit
                     End If
                 End If
             Else
-                Directory.CreateDirectory(runPath)
+                Directory.CreateDirectory(runPath.Replace("\", "/"))
                 copiarArchivo(0, runPath)
                 copiarArchivo(1, runPath)
                 copiarArchivo(2, runPath)

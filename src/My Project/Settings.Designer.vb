@@ -48,6 +48,14 @@ Namespace My
                 Return CType(Me("SupportHost"), String)
             End Get
         End Property
+
+        <Global.System.Configuration.ApplicationScopedSettingAttribute(),
+         Global.System.Configuration.DefaultSettingValueAttribute("http://127.0.0.1:18080/")>
+        Public ReadOnly Property UpdateUrl() As String
+            Get
+                Return CType(Me("UpdateUrl"), String)
+            End Get
+        End Property
     End Class
 End Namespace
 

@@ -1,8 +1,10 @@
 ' Stand-in for the VDI service that JalnoVan signs in to, which no machine here can reach: an
 ' HttpListener at the program's own ApiUrl setting that answers ?api&username=NAME from the
 ' users file, encrypted in two stages with the program's AesKey and AesIV settings, and a TCP
-' listener on 127.0.0.1 that stands for the remote desktops (it only accepts connections).
-' Start: VdiServer.exe PATH-TO-JalnoVan.exe.config
+' listener on 127.0.0.1 that stands for the remote desktops (it only accepts connections). At
+' the UpdateUrl setting it is the update server too: ?api&filesize=NAME answers the size of NAME
+' in the updates folder, and download/NAME sends it.
+' Start: VdiServer.exe PATH-TO-JalnoVan.exe.config [UPDATES-FOLDER]
 Imports System.IO
 Imports System.Net
 Imports System.Net.Sockets
@@ -17,19 +19,23 @@ Public Module VdiServer
 
     Private settings As Dictionary(Of String, String)
     Private usersFile As String
+    Private updates As String
     Private ReadOnly desktops As New List(Of TcpClient)
 
     Sub Main(args As String())
-        Start(args(0), Path.Combine(AppDomain.CurrentDomain.BaseDirectory, "users.txt"))
+        Start(args(0), Path.Combine(AppDomain.CurrentDomain.BaseDirectory, "users.txt"), If(args.Length > 1, args(1), "."))
         Console.WriteLine("VdiServer: API at {0}, desktop at 127.0.0.1:{1}", settings("ApiUrl"), DesktopPort)
         Thread.Sleep(Timeout.Infinite)
     End Sub
 
-    Public Sub Start(configFile As String, users As String)
+    Public Sub Start(configFile As String, users As String, updatesFolder As String)
         settings = XDocument.Load(configFile).Descendants("setting").ToDictionary(Function(s) s.@name, Function(s) s.<value>.Value)
         usersFile = users
+        updates = updatesFolder
         Dim api As New HttpListener
-        api.Prefixes.Add(settings("ApiUrl"))
+        For Each url In {settings("ApiUrl"), settings("UpdateUrl")}.Distinct()
+            api.Prefixes.Add(url)
+        Next
         api.Start()
         Dim desktop As New TcpListener(IPAddress.Loopback, DesktopPort)
         desktop.Start()
@@ -53,9 +59,14 @@ Public Module VdiServer
 
     Private Sub Answer(context As HttpListenerContext)
         Dim query = context.Request.QueryString
+        Dim served = Path.Combine(updates, Path.GetFileName(If(query("filesize"), context.Request.Url.AbsolutePath)))
         Dim text As String = "error: peticion desconocida"
         If query("username") IsNot Nothing Then text = SignIn(query("username"))
+        If query("filesize") IsNot Nothing Then text = If(File.Exists(served), New FileInfo(served).Length.ToString(), "error: no hay tal archivo")
         Dim body = Encoding.UTF8.GetBytes(text)
+        If context.Request.Url.AbsolutePath.Contains("/download/") Then
+            If File.Exists(served) Then body = File.ReadAllBytes(served) Else context.Response.StatusCode = 404
+        End If
         context.Response.OutputStream.Write(body, 0, body.Length)
         context.Response.Close()
     End Sub

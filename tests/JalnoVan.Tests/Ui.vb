@@ -78,13 +78,14 @@ End Module
 
 ' The stand-in VDI server of stubs/, started once for the tests that sign in.
 Module StandIns
+    Public ReadOnly Updates As String = IO.Directory.CreateDirectory(IO.Path.Combine(IO.Path.GetTempPath(), "JalnoVan.Tests.updates")).FullName
     Private started As Boolean
 
     Sub StartServer()
         If started Then Return
         started = True
         Dim dir = IO.Path.GetDirectoryName(GetType(StandIns).Assembly.Location)
-        VdiServer.VdiServer.Start(IO.Path.Combine(dir, "JalnoVan.exe.config"), IO.Path.Combine(dir, "users.txt"))
+        VdiServer.VdiServer.Start(IO.Path.Combine(dir, "JalnoVan.exe.config"), IO.Path.Combine(dir, "users.txt"), Updates)
     End Sub
 
     ' Signs in through frmConnect's button, as a user does; returns the message boxes' texts.
