@@ -16,11 +16,9 @@ Namespace AxMSTSCLib
     End Class
 
     Public Class IMsTscAxEvents_OnFatalErrorEvent
-        Public errorCode As Integer
     End Class
 
     Public Class IMsTscAxEvents_OnLogonErrorEvent
-        Public lError As Integer
     End Class
 
     Public Class SecuredSettings
