@@ -51,14 +51,22 @@ Partial Public Class frmConnect
         Application.DoEvents()
         frmLoading.Refresh()
 
-        'decrypt the stage 1
-        Dim stage1 = DecryptAES256(result, key, iv)
-        'has the stage 2 data and key
-        Dim keyset = Split(stage1, "|@|")
-        'decrypt stage 2 with stage1 key
-        Dim stage2 = DecryptAES256(keyset(0), keyset(1), iv)
-        'deserialize stage2 from json
-        Dim objDic As Dictionary(Of String, String) = (New JavaScriptSerializer).Deserialize(Of Dictionary(Of String, String))(stage2)
+        Dim objDic As Dictionary(Of String, String)
+        Try
+            'decrypt the stage 1
+            Dim stage1 = DecryptAES256(result, key, iv)
+            'has the stage 2 data and key
+            Dim keyset = Split(stage1, "|@|")
+            'decrypt stage 2 with stage1 key
+            Dim stage2 = DecryptAES256(keyset(0), keyset(1), iv)
+            'deserialize stage2 from json
+            objDic = (New JavaScriptSerializer).Deserialize(Of Dictionary(Of String, String))(stage2)
+        Catch ex As Exception
+            frmLoading.Close()
+            Me.Visible = True
+            MsgBox("Los datos ingresados no son correctos, ocurrió un error al consultar:" & vbCrLf & vbCrLf & result, MsgBoxStyle.Critical)
+            Return False
+        End Try
 
         'build the connection with decrypted properties
         rdp.Server = objDic("garnorenServer")

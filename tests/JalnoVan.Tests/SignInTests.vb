@@ -35,6 +35,25 @@ Public Class SignInTests
     End Sub
 
     <Fact>
+    Sub AnswerThatDoesNotDecryptGivesTheSignInBack()
+        Ui.Run(Sub()
+                   Dim apiUrl = MySettings.Default.ApiUrl
+                   MySettings.Default("ApiUrl") = "http://127.0.0.1:18081/"
+                   StandIns.AnswerOnce(MySettings.Default.ApiUrl, "")
+                   Dim texts As List(Of String)
+                   Try
+                       texts = StandIns.SignIn("ana", "x")
+                   Finally
+                       MySettings.Default("ApiUrl") = apiUrl
+                   End Try
+                   Assert.Single(texts)
+                   Assert.StartsWith("Los datos ingresados no son correctos", texts(0))
+                   Assert.True(MyProject.Forms.frmConnect.Visible)
+                   Assert.False(MyProject.Forms.frmLoading.Visible)
+               End Sub)
+    End Sub
+
+    <Fact>
     Sub RememberedCredentialsAreStoredEncryptedRestoredAndForgotten()
         StandIns.StartServer()
         Ui.Run(Sub()

@@ -88,6 +88,21 @@ Module StandIns
         VdiServer.VdiServer.Start(IO.Path.Combine(dir, "JalnoVan.exe.config"), IO.Path.Combine(dir, "users.txt"), Updates)
     End Sub
 
+    ' A server at url that answers one request with text, then is gone.
+    Sub AnswerOnce(url As String, text As String)
+        Dim server As New Net.HttpListener
+        server.Prefixes.Add(url)
+        server.Start()
+        Tasks.Task.Run(Sub()
+                           Dim context = server.GetContext()
+                           Dim body = System.Text.Encoding.UTF8.GetBytes(text)
+                           context.Response.ContentLength64 = body.Length
+                           context.Response.OutputStream.Write(body, 0, body.Length)
+                           context.Response.Close()
+                           server.Stop()
+                       End Sub)
+    End Sub
+
     ' Signs in through frmConnect's button, as a user does; returns the message boxes' texts.
     Function SignIn(login As String, password As String) As List(Of String)
         StartServer()
