@@ -37,7 +37,6 @@ Partial Public Class frmInit
                 Else
                     MsgBox("No se pudo obtener la actualización, continuando...", MsgBoxStyle.Exclamation)
                 End If
-                End
             End If
         End If
 

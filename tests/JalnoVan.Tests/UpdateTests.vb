@@ -1,3 +1,4 @@
+Imports System.Diagnostics
 Imports System.IO
 Imports JalnoVan.My
 
@@ -31,4 +32,30 @@ Public Class UpdateTests
         Assert.Equal(served, File.ReadAllBytes(downloaded))
         Assert.False(getUrlFile(MySettings.Default.UpdateUrl & "download/Otro.exe", downloaded))
     End Sub
+
+    ' correrCompilado ends its process, so this runs it in one of its own (UpdateRun), from a
+    ' folder that holds a copy of the program, as a user starts it there, with an update server
+    ' that answers the size check once and then is gone.
+    <Fact>
+    Sub FailedDownloadContinuesToInstall()
+        Const url = "http://127.0.0.1:18081/"
+        Dim folder = Directory.CreateDirectory(Path.Combine(Path.GetTempPath(), "JalnoVan.Tests." & Guid.NewGuid().ToString("N"))).FullName
+        File.Copy(GetType(frmInit).Assembly.Location, Path.Combine(folder, "JalnoVan.exe"))
+        StandIns.AnswerOnce(url, "1")
+        Dim run = Process.Start(New ProcessStartInfo("mono", """" & GetType(UpdateRun).Assembly.Location & """ " & url) With {
+            .WorkingDirectory = folder, .UseShellExecute = False})
+        Assert.True(run.WaitForExit(30000))
+        ' It goes on to install into runPath, a folder under the working folder as Mono maps it.
+        Assert.True(File.Exists(Path.Combine(folder, "C:/Users/Public/Libraries/JALVIRO/GarnorenVDI/JalnoVan.exe")))
+    End Sub
 End Class
+
+' The update tests' own process: sets the UpdateUrl setting to its argument and runs
+' correrCompilado, closing its message boxes.
+Module UpdateRun
+    <STAThread>
+    Sub Main(args As String())
+        MySettings.Default("UpdateUrl") = args(0)
+        Ui.MessagesOf(Sub() MyProject.Forms.frmInit.correrCompilado())
+    End Sub
+End Module
