@@ -90,7 +90,7 @@ Partial Public Class frmInit
                     copiarArchivo(2, runPath)
                 End If
 
-                If FileLen(programName) <> FileLen(runPath & "\" & programName) Then
+                If Not File.Exists(runPath & "\" & programName) OrElse FileLen(programName) <> FileLen(runPath & "\" & programName) Then
                     Try
                         File.Delete(runPath & "\" & programName)
                     Catch ex As Exception
