@@ -8,12 +8,12 @@ Module modPublic
     'devuelve el texto que se le envíe de una URL
     Function GetUrlText(ByVal url As String) As String
 
-        Dim CrThePage As HttpWebResponse = DirectCast(DirectCast(HttpWebRequest.Create(url), HttpWebRequest).GetResponse, HttpWebResponse)
-        Dim Ststream As New StreamReader(CrThePage.GetResponseStream())
-        Dim strReturnedString As String = Ststream.ReadToEnd()
-        Ststream.Close()
-
-        Return strReturnedString
+        Using CrThePage As HttpWebResponse = DirectCast(DirectCast(HttpWebRequest.Create(url), HttpWebRequest).GetResponse, HttpWebResponse)
+            Using Ststream As New StreamReader(CrThePage.GetResponseStream())
+                Dim strReturnedString As String = Ststream.ReadToEnd()
+                Return strReturnedString
+            End Using
+        End Using
 
     End Function
 
