@@ -183,7 +183,7 @@ Partial Public Class frmConnect
     End Sub
 
     Private Sub rdp_OnFatalError(sender As Object, e As AxMSTSCLib.IMsTscAxEvents_OnFatalErrorEvent) Handles rdp.OnFatalError
-        MsgBox("Fatal error: " & e.ToString)
+        MsgBox("Fatal error: " & e.errorCode)
     End Sub
 
     Private Sub rdp_OnDisconnected(sender As Object, e As AxMSTSCLib.IMsTscAxEvents_OnDisconnectedEvent) Handles rdp.OnDisconnected

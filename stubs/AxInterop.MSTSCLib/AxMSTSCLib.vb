@@ -16,6 +16,7 @@ Namespace AxMSTSCLib
     End Class
 
     Public Class IMsTscAxEvents_OnFatalErrorEvent
+        Public errorCode As Integer
     End Class
 
     Public Class IMsTscAxEvents_OnLogonErrorEvent
