@@ -304,7 +304,7 @@ Partial Public Class frmConnect
     End Sub
 
     Private Sub txtPass_KeyDown(sender As Object, e As KeyEventArgs) Handles txtPass.KeyDown
-        If e.KeyCode = Keys.Enter Then Call Conectar()
+        If e.KeyCode = Keys.Enter Then Call btnConectar_Click(sender, e)
     End Sub
 
     Private Sub btnConectar_Click(sender As Object, e As EventArgs) Handles btnConectar.Click
