@@ -8,10 +8,9 @@ Module modPublic
     'devuelve el texto que se le envíe de una URL
     Function GetUrlText(ByVal url As String) As String
 
-        Using CrThePage As HttpWebResponse = DirectCast(DirectCast(HttpWebRequest.Create(url), HttpWebRequest).GetResponse, HttpWebResponse)
-            Using Ststream As New StreamReader(CrThePage.GetResponseStream())
-                Dim strReturnedString As String = Ststream.ReadToEnd()
-                Return strReturnedString
+        Using response As HttpWebResponse = DirectCast(HttpWebRequest.Create(url).GetResponse, HttpWebResponse)
+            Using reader As New StreamReader(response.GetResponseStream())
+                Return reader.ReadToEnd()
             End Using
         End Using
 
@@ -20,10 +19,10 @@ Module modPublic
     'Centra un formulario en la actual resolución del monitor.
     Function centrarFrm(frm, Optional ByVal lockTop = False)
         Dim r As Rectangle = frm.Bounds
-        Dim Screen = System.Windows.Forms.Screen.FromRectangle(r)
-        Dim scrSize As Size = Screen.Bounds.Size
-        Dim oWidth As Integer = Screen.Bounds.X
-        Dim oHeight As Integer = Screen.Bounds.Y
+        Dim monitor = Screen.FromRectangle(r)
+        Dim scrSize As Size = monitor.Bounds.Size
+        Dim originX As Integer = monitor.Bounds.X
+        Dim originY As Integer = monitor.Bounds.Y
         ' Dividing with / gives a Double that is rounded to even when converted, so a 1025-pixel
         ' height halves to 512.
         Dim fWidth As Integer = scrSize.Width / 2
@@ -39,7 +38,7 @@ Module modPublic
 
         ' Adds the screen's own origin so that a form on a secondary monitor stays on that
         ' monitor.
-        frm.Location = New Point(oWidth + fWidth - cWidth, oHeight + fHeight - cHeight)
+        frm.Location = New Point(originX + fWidth - cWidth, originY + fHeight - cHeight)
     End Function
 
     'Bajar archivo
