@@ -27,8 +27,8 @@ Partial Public Class frmInit
             If miActualizacion <> lenArchivo Then
                 MsgBox("Hay una nueva versión del cliente JALVIRO GaleónVDI Workspace, se descargará automaticamente... " & vbNewLine & vbNewLine & vbNewLine & "Info:" & miActualizacion & ":" & lenArchivo, MsgBoxStyle.Information)
                 Dim tmpFile As String = ".tmp." & DateTime.Now.Ticks
-                Dim actualizicionDescargada As Boolean = getUrlFile(My.Settings.UpdateUrl & "download/JalnoVan.exe", tmpFile)
-                If actualizicionDescargada Then
+                Dim actualizacionDescargada As Boolean = getUrlFile(My.Settings.UpdateUrl & "download/JalnoVan.exe", tmpFile)
+                If actualizacionDescargada Then
                     System.IO.File.Move(programName, applicationDir & "\.tmp." & DateTime.Now.Ticks)
                     System.IO.File.Move(tmpFile, programName)
                     MsgBox("Actualización descargada correctamente, reiniciando...", MsgBoxStyle.Information)
@@ -119,7 +119,7 @@ Partial Public Class frmInit
 
     Sub copiarArchivo(num, rutaDestino)
         Dim embedded As Stream
-        Dim reader As FileStream
+        Dim target As FileStream
         Dim archivo = ""
         If num = 0 Then
             archivo = "AxInterop.MSTSCLib.dll"
@@ -131,10 +131,10 @@ Partial Public Class frmInit
             Return
         End If
         embedded = Assembly.GetExecutingAssembly().GetManifestResourceStream("JalnoVan." & archivo)
-        reader = New FileStream(rutaDestino & "\" & archivo, FileMode.Create)
-        embedded.CopyTo(reader)
+        target = New FileStream(rutaDestino & "\" & archivo, FileMode.Create)
+        embedded.CopyTo(target)
         embedded.Close()
-        reader.Close()
+        target.Close()
     End Sub
 
     'Borra los temporales que dejan la actualización y la instalación en la carpeta del programa.
