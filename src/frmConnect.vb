@@ -20,11 +20,11 @@ Partial Public Class frmConnect
 
     Public Sub New()
         InitializeComponent()
-        AddHandler Load, AddressOf Form1_Load
+        AddHandler Load, AddressOf frmConnect_Load
     End Sub
 
     'Recupera las credenciales recordadas.
-    Private Sub Form1_Load(sender As Object, e As EventArgs)
+    Private Sub frmConnect_Load(sender As Object, e As EventArgs)
         If regkey Is Nothing OrElse regkey.GetValue("user") Is Nothing Then Return
         txtLogin.Text = DecryptAES256(regkey.GetValue("user"), key, iv)
         txtPass.Text = DecryptAES256(regkey.GetValue("pass"), key, iv)
@@ -352,8 +352,8 @@ Partial Public Class frmConnect
     End Sub
 
     Private Sub Label5_Click(sender As Object, e As EventArgs) Handles Label5.Click
-        Dim pp As String = Path.GetDirectoryName(System.Reflection.Assembly.GetExecutingAssembly.Location)
-        Process.Start(pp & "\WinMTR.exe", My.Settings.SupportHost)
+        Dim applicationDir As String = Path.GetDirectoryName(System.Reflection.Assembly.GetExecutingAssembly.Location)
+        Process.Start(applicationDir & "\WinMTR.exe", My.Settings.SupportHost)
 
     End Sub
 

@@ -12,7 +12,7 @@ Public Class frmLoading
     End Sub
 
 
-    Private Sub Timer1_Tick(sender As Object, e As EventArgs) Handles tmrRefresh.Tick
+    Private Sub tmrRefresh_Tick(sender As Object, e As EventArgs) Handles tmrRefresh.Tick
         Me.Refresh()
     End Sub
 End Class
